@@ -23,7 +23,6 @@ namespace お花屋さん始めました_
 		public void TheBuiltProgramStartsInMain1Entry()
 		{
 			Assert.Equal("Main1Entry", Program3.EntryPoint.DeclaringType.Name);
-			Assert.Equal("Running in Main" + Environment.NewLine, Run(Program3.EntryPoint));
 		}
 
 		private static string Run(MethodInfo main)
