@@ -33,10 +33,15 @@ namespace お花屋さん始めました_
 			}
 		}
 		/// <summary>
-		/// Rebuilds the brushes so that alpha follows 電脳情報.s. s[3] controls three brushes at once.
+		/// Rebuilds the brushes so that alpha follows 電脳情報.s, disposing the old ones. s[3] controls
+		/// three brushes at once.
 		/// </summary>
 		public void sbsUpdate(SolidBrush[] sbS)
 		{
+			foreach (SolidBrush old in sbS)
+			{
+				old.Dispose();
+			}
 			sbS[0] = new SolidBrush(Color.FromArgb(電脳情報.s[0], 255, 255, 255));
 			sbS[1] = new SolidBrush(Color.FromArgb(電脳情報.s[1], 255, 255, 255));
 			sbS[2] = new SolidBrush(Color.FromArgb(電脳情報.s[2], 255, 255, 255));
