@@ -281,15 +281,15 @@ namespace お花屋さん始めました_
 		private int[] random = new int[3];
 		private Font[] f = new Font[]
 		{
-			new Font("BIZ UDB ゴシック", 18f),
-			new Font("BIZ UDB ゴシック", 28f),
-			new Font("BIZ UDB ゴシック", 32f),
-			new Font("BIZ UDB ゴシック", 38f),
-			new Font("BIZ UDB ゴシック", 44f),
-			new Font("BIZ UDB ゴシック", 54f),
-			new Font("BIZ UDB ゴシック", 64f),
-			new Font("BIZ UDB ゴシック", 128f),
-			new Font("BIZ UDB ゴシック", 400f)
+			new Font("BIZ UDPゴシック", 18f),
+			new Font("BIZ UDPゴシック", 28f),
+			new Font("BIZ UDPゴシック", 32f),
+			new Font("BIZ UDPゴシック", 38f),
+			new Font("BIZ UDPゴシック", 44f),
+			new Font("BIZ UDPゴシック", 54f),
+			new Font("BIZ UDPゴシック", 64f),
+			new Font("BIZ UDPゴシック", 128f),
+			new Font("BIZ UDPゴシック", 400f)
 		};
 		private Pen[] p = new Pen[]
 		{
