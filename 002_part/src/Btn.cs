@@ -57,7 +57,7 @@ namespace お花屋さん始めました_
         /// and the back room closed, back-room actions (6 to 9) need it open.
         /// </summary>
         public void mouseDown(MouseEventArgs e, int[] flower, int[] yen, int[] haveMoney, int[] status,
-            string[] RightTextWords, string[] word, int EventNumber, int Research3, 
+            string[] RightTextWords, string[] word, int EventNumber, int stoppedTimers, 
             Timer tm, Timer tmM, Timer tmD)
         {
            
@@ -75,7 +75,7 @@ namespace お花屋さん始めました_
                 case 1:
                     if (this.contains(e) && haveMoney[0] >= 0 && Program.入荷中 == false)
                     { 
-                        借金(haveMoney, Research3, word, tm, tmM, tmD);
+                        借金(haveMoney, stoppedTimers, word, tm, tmM, tmD);
                         リターンCheck = 1;
                     }
                    
@@ -135,7 +135,7 @@ namespace お花屋さん始めました_
         /// have no key, and リターンCheck is not set here.
         /// </summary>
         public void KeyDown(KeyEventArgs e, int[] flower, int[] yen, int[] haveMoney, int[] status, 
-            string[] RightTextWords, string[] word, int EventNumber, int Research3,
+            string[] RightTextWords, string[] word, int EventNumber, int stoppedTimers,
             Timer tm, Timer tmM, Timer tmD)
         {
             switch (EventNumber)
@@ -153,7 +153,7 @@ namespace お花屋さん始めました_
                         && haveMoney[0] >= 0 
                         && Program.入荷中 == false)
                     { 
-                        借金(haveMoney, Research3, word, tm, tmM, tmD);
+                        借金(haveMoney, stoppedTimers, word, tm, tmM, tmD);
                     }
                     break;
                 case 2:
@@ -236,22 +236,22 @@ namespace お花屋さん始めました_
            
         }
         /// <summary>
-        /// Research3 is a by-value copy used only to remember which timers to restart: 1 for tm, 2
+        /// stoppedTimers is a by-value copy used only to remember which timers to restart: 1 for tm, 2
         /// for tmM, 3 for both.
         /// </summary>
-        public void 借金(int[] haveMoney, int Research3, string[] word, 
+        public void 借金(int[] haveMoney, int stoppedTimers, string[] word, 
             Timer tm, Timer tmM, Timer tmD)
         {
             if (初めての借金)
             {
                 // The timers stop while the first-loan message box is up; a nested check catches
                 // tm and tmM both running, and after it the second if sees tmM stopped.
-                if (tm.Enabled) { tm.Stop(); Research3 = 1; if (tmM.Enabled) { tmM.Stop(); Research3 = 3; } }
-                if (tmM.Enabled) { tmM.Stop(); Research3 = 2; }
+                if (tm.Enabled) { tm.Stop(); stoppedTimers = 1; if (tmM.Enabled) { tmM.Stop(); stoppedTimers = 3; } }
+                if (tmM.Enabled) { tmM.Stop(); stoppedTimers = 2; }
                 MessageBox.Show(word[6], word[5],
                     MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
                 初めての借金 = false;
-                switch (Research3)
+                switch (stoppedTimers)
                 {
                     case 0 : break;
                     case 1 : tm.Start(); break;

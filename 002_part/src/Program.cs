@@ -27,7 +27,7 @@ namespace お花屋さん始めました_
 		private int[] haveMoney;
 		private int[] status;
 		private bool ok = false;
-		private int Research3 = 0;
+		private int stoppedTimers = 0;
 		private int[] random;
 		public static bool 入荷中 = false;
 		public static Font[] f;
@@ -202,7 +202,7 @@ namespace お花屋さん始めました_
 			mBtn[0].リターンCheck = 0;
 			for (int i = 0; i < 10; i++)
 			{
-				mBtn[i].mouseDown(e, flower, yen, haveMoney, status, RightTextWords, word, i, Research3, tm, tmM, tmD);
+				mBtn[i].mouseDown(e, flower, yen, haveMoney, status, RightTextWords, word, i, stoppedTimers, tm, tmM, tmD);
 				if (haveMoney[0] < 0)
 				{
 					イベントc.GameOver(word, tm, tmM);
@@ -223,7 +223,7 @@ namespace お花屋さん始めました_
 			// mouse-only.
 			for (int i = 0; i < 7; i++)
 			{
-				mBtn[i].KeyDown(e, flower, yen, haveMoney, status, RightTextWords, word, i, Research3, tm, tmM, tmD);
+				mBtn[i].KeyDown(e, flower, yen, haveMoney, status, RightTextWords, word, i, stoppedTimers, tm, tmM, tmD);
 				if (haveMoney[0] < 0)
 				{
 					イベントc.GameOver(word, tm, tmM);
