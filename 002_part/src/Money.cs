@@ -9,8 +9,8 @@ namespace お花屋さん始めました_
     class Money
     {
         private int mHaveMoney;
-        private string mSstock;
-        private string mMstock;
+        private string mSlabel;
+        private string mMlabel;
         private Font mMf;
         private Font mSf;
         private SolidBrush mMsb;
@@ -18,10 +18,10 @@ namespace お花屋さん始めました_
         private int mMx, mMy, mSx, mSy;
         public bool mEnable = true;
         public bool m販売時=true;
-        public Money(int haveMoney, string mstock,string sstock,
+        public Money(int haveMoney, string mlabel,string slabel,
             Font mf, Font sf, SolidBrush msb, SolidBrush ssb, int mx, int my, int sx, int sy)
         {
-            this.mHaveMoney = haveMoney; this.mMstock = mstock; this.mSstock = sstock;
+            this.mHaveMoney = haveMoney; this.mMlabel = mlabel; this.mSlabel = slabel;
             this.mMf = mf; this.mSf = sf; 
             this.mMsb = msb;this.mSsb = ssb; 
             this.mMx = mx; this.mMy = my; this.mSx = sx; this.mSy = sy;
@@ -33,8 +33,8 @@ namespace お花屋さん始めました_
             if (mEnable == false) { }
             else
             {
-                if (m販売時) {g.DrawString(mMstock + this.mHaveMoney + "円", mMf, mMsb, mMx, mMy); }
-                else { g.DrawString(mSstock + this.mHaveMoney + "円", mSf, mSsb, mSx, mSy); }
+                if (m販売時) {g.DrawString(mMlabel + this.mHaveMoney + "円", mMf, mMsb, mMx, mMy); }
+                else { g.DrawString(mSlabel + this.mHaveMoney + "円", mSf, mSsb, mSx, mSy); }
             }
             
         }
