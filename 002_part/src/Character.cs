@@ -3,7 +3,7 @@ using System.Drawing;
 namespace お花屋さん始めました_
 {
     /// <summary>
-    /// Stick-figure customer; status holds x1, y1, x2, y2 of the body line, 535,70 to 535,140.
+    /// Stick-figure customer; bodyLine holds x1, y1, x2, y2 of its body, 535,70 to 535,140.
     /// </summary>
     class Character
     {
@@ -12,7 +12,7 @@ namespace お花屋さん始めました_
         PointF[] curvePoints2 = new PointF[3];
         PointF[] curvePoints3 = new PointF[3];
         PointF[] curvePoints4 = new PointF[3];
-        private int[] status = new int[] { 535, 70, 535, 140 };
+        private int[] bodyLine = new int[] { 535, 70, 535, 140 };
         private Pen mP = new Pen(Color.White);
         private SolidBrush mSB = new SolidBrush(Color.White);
         private Rectangle mWindowFrameRectR = new Rectangle(500, 0, 100, 175);
@@ -24,20 +24,20 @@ namespace お花屋さん始めました_
             this.mBM = bm;
             // The shoulder point is y2 - (y2 / 4 + 10) with integer division: 140 - (35 + 10) =
             // 95.
-            PointF startPointA = new PointF(this.status[0],
-             this.status[3] - (this.status[3] / 4 + 10));
-            PointF point01A = new PointF(this.status[2] - 15, this.status[3] - 10);
-            PointF point02A = new PointF(this.status[2] + 15, this.status[3] - 10);
+            PointF startPointA = new PointF(this.bodyLine[0],
+             this.bodyLine[3] - (this.bodyLine[3] / 4 + 10));
+            PointF point01A = new PointF(this.bodyLine[2] - 15, this.bodyLine[3] - 10);
+            PointF point02A = new PointF(this.bodyLine[2] + 15, this.bodyLine[3] - 10);
             // Arms are three-point polylines from the shoulder through an elbow at y2 - 10 to a
             // hand at y2 - 15 or y2; entry and exit swap the elbow side.
-            PointF point03A = new PointF(this.status[2] - 35, this.status[3] - 15);
-            PointF point04A = new PointF(this.status[2] - 5, this.status[3]);
-            PointF point05A = new PointF(this.status[0],
-             this.status[3] - (this.status[3] / 4 + 10));
-            PointF point06A = new PointF(this.status[2] + 15, this.status[3] - 10);
-            PointF point07A = new PointF(this.status[2] - 15, this.status[3] - 10);
-            PointF point08A = new PointF(this.status[2] + 35, this.status[3] - 15);
-            PointF point09A = new PointF(this.status[2] + 5, this.status[3]);
+            PointF point03A = new PointF(this.bodyLine[2] - 35, this.bodyLine[3] - 15);
+            PointF point04A = new PointF(this.bodyLine[2] - 5, this.bodyLine[3]);
+            PointF point05A = new PointF(this.bodyLine[0],
+             this.bodyLine[3] - (this.bodyLine[3] / 4 + 10));
+            PointF point06A = new PointF(this.bodyLine[2] + 15, this.bodyLine[3] - 10);
+            PointF point07A = new PointF(this.bodyLine[2] - 15, this.bodyLine[3] - 10);
+            PointF point08A = new PointF(this.bodyLine[2] + 35, this.bodyLine[3] - 15);
+            PointF point09A = new PointF(this.bodyLine[2] + 5, this.bodyLine[3]);
             PointF[] curvePoints2A = {
                startPointA,
                point01A,
@@ -72,9 +72,9 @@ namespace お花屋さん始めました_
         public void CharaMove(Graphics g)
         {
             g.FillEllipse(this.mSB, this.mHeadRect);//顔
-            g.DrawLine(this.mP, this.status[0], this.status[1], this.status[2], this.status[3]);//身体
-            g.DrawLine(this.mP, this.status[0], this.status[3], this.status[2] + 25, this.status[3] + 35);//右足
-            g.DrawLine(this.mP, this.status[0], this.status[3], this.status[2] - 25, this.status[3] + 35);//左足
+            g.DrawLine(this.mP, this.bodyLine[0], this.bodyLine[1], this.bodyLine[2], this.bodyLine[3]);//身体
+            g.DrawLine(this.mP, this.bodyLine[0], this.bodyLine[3], this.bodyLine[2] + 25, this.bodyLine[3] + 35);//右足
+            g.DrawLine(this.mP, this.bodyLine[0], this.bodyLine[3], this.bodyLine[2] - 25, this.bodyLine[3] + 35);//左足
         }
         public void CharaArmEnter(Graphics g)
         {
