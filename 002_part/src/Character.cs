@@ -38,30 +38,26 @@ namespace お花屋さん始めました_
             PointF point07A = new PointF(this.bodyLine[2] - 15, this.bodyLine[3] - 10);
             PointF point08A = new PointF(this.bodyLine[2] + 35, this.bodyLine[3] - 15);
             PointF point09A = new PointF(this.bodyLine[2] + 5, this.bodyLine[3]);
-            PointF[] curvePoints2A = {
+            this.curvePoints1 = new PointF[] {
                startPointA,
                point01A,
                point03A
             };
-            PointF[] curvePoints3A = {
+            this.curvePoints2 = new PointF[] {
                startPointA,
                point02A,
                point04A,
             };
-            PointF[] curvePoints4A = {
+            this.curvePoints3 = new PointF[] {
                point05A,
                point06A,
                point08A,
             };
-            PointF[] curvePoints5A = {
+            this.curvePoints4 = new PointF[] {
                point05A,
                point07A,
                point09A
             };
-            this.curvePoints1 = curvePoints2A;
-            this.curvePoints2 = curvePoints3A;
-            this.curvePoints3 = curvePoints4A;
-            this.curvePoints4 = curvePoints5A;
         }
         public void ShopWindowFrame(Graphics g)
         {           
