@@ -87,8 +87,8 @@ namespace お花屋さん始めました_
 			mBtn[3] = new Btn("  開店（c）", f[4], sb[3], sb[2], Rect[10], Rect[9]);
 			// Buttons 4 and 5 share button 3's drawing rectangle and have an empty second
 			// rectangle. m電脳チェック 0, 1 and 2 tells the three buttons apart.
-			mBtn[4] = new Btn("  閉店（c）", f[4], sb[3], null, Rect[10], new Rectangle(0, 0, 0, 0));
-			mBtn[5] = new Btn("  開始（c）", f[4], sb[3], null, Rect[10], new Rectangle(0, 0, 0, 0));
+			mBtn[4] = new Btn("  閉店（c）", f[4], sb[3], null, Rect[10], Rectangle.Empty);
+			mBtn[5] = new Btn("  開始（c）", f[4], sb[3], null, Rect[10], Rectangle.Empty);
 			mBtn[6] = new Btn("戻る（b）", f[3], sb[2], sb[3], Rect[22], Rect[22]);
 			mBtn[7] = new Btn("購入する", f[1], sb[2], sb[3], Rect[13], Rect[13]);
 			mBtn[8] = new Btn("購入する", f[1], sb[2], sb[3], Rect[16], Rect[16]);
@@ -121,8 +121,8 @@ namespace お花屋さん始めました_
 			mPaintRect[7] = new PaintRectangle(sb[2], null, Rect[24], true);
 			mPaintRect[8] = new PaintRectangle(sb[3], null, Rect[23], true);
 			mBoard[0] = new Board(bm[4], "開店中", f[3], sb[2], Rect[12], Rect[11]);
-			mBoard[1] = new Board(bm[4], "閉店中", f[3], sb[2], new Rectangle(0, 0, 0, 0), Rect[11]);
-			mBoard[2] = new Board(bm[4], "未開店", f[3], sb[2], new Rectangle(0, 0, 0, 0), Rect[11]);
+			mBoard[1] = new Board(bm[4], "閉店中", f[3], sb[2], Rectangle.Empty, Rect[11]);
+			mBoard[2] = new Board(bm[4], "未開店", f[3], sb[2], Rectangle.Empty, Rect[11]);
 			// A board is shown only while its 電脳情報.s flag equals 255. With the initial table, only
 			// 未開店 is shown.
 			mBoard[0].開店中か = 電脳情報.s[8] == 255;
@@ -218,7 +218,6 @@ namespace お花屋さん始めました_
 		}
 		protected override void OnKeyDown(KeyEventArgs e)
 		{
-			Keys keyCode = e.KeyCode;
 			// Only buttons 0 to 6 respond to keys, so the three purchase buttons (7 to 9) are
 			// mouse-only.
 			for (int i = 0; i < 7; i++)
