@@ -14,7 +14,6 @@ namespace お花屋さん始めました_
 		/// </summary>
 		public void timer(int[] flower, int[] y, int[] haveMoney, int[] status, int[] random, string[] RightTextWords, string[] word)
 		{
-			bool flag = true;
 			if (this.店を出て行った)
 			{
 				this.店を出て行った = false;
@@ -45,7 +44,7 @@ namespace お花屋さん始めました_
 					return;
 				}
 			}
-			else if (this.店内に客がいるか == flag)
+			else
 			{
 				if (flower[0] > 0)
 				{
