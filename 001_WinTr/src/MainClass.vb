@@ -14,7 +14,6 @@ Public Class MainClass
                 ' call below throws and the error appears in the message box.
                 theInstance = theAssembly.CreateInstance("Class1.Class1")
 
-                Dim theResult As Object
                 Dim theField As System.Reflection.FieldInfo
 
                 ' GetFields lists only public fields, and the name match is case-sensitive.
@@ -26,7 +25,7 @@ Public Class MainClass
 
 
                 ' Called only after the tag is written, so Load sees the current value.
-                theResult = theInstance.GetType.InvokeMember("Load", Reflection.BindingFlags.InvokeMethod, Nothing, theInstance, Nothing)
+                theInstance.GetType.InvokeMember("Load", Reflection.BindingFlags.InvokeMethod, Nothing, theInstance, Nothing)
 
 
                 Dim theOutField As System.Reflection.FieldInfo
